@@ -193,7 +193,6 @@ Partial Class MainForm
         Me.txtSearch.Font = New Font("Segoe UI", 10.0F)
         Me.txtSearch.Location = New Point(2, 38)
         Me.txtSearch.Size = New Size(382, 25)
-        Me.txtSearch.PlaceholderText = "Search projects..."
         '
         'btnNew
         '

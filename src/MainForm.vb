@@ -633,9 +633,12 @@ Partial Public Class MainForm
                 For Each existingFolder As String In Directory.GetDirectories(_dataDirectory)
                     Directory.Delete(existingFolder, True)
                 Next
-                ' The overwrite flag is set because Legion.db is still present. Without it, an
-                ' archive containing that file would fail here.
-                ZipFile.ExtractToDirectory(dialog.FileName, _dataDirectory, True)
+                ' Legion.db is still present, so it is removed first when the archive holds one.
+                ' Without that, extracting an archive containing that file would fail here.
+                Using archive As ZipArchive = ZipFile.OpenRead(dialog.FileName)
+                    If archive.GetEntry("Legion.db") IsNot Nothing Then File.Delete(Path.Combine(_dataDirectory, "Legion.db"))
+                End Using
+                ZipFile.ExtractToDirectory(dialog.FileName, _dataDirectory)
                 ' A new Database is opened on the same directory so that later reads see the
                 ' restored file.
                 _database = New Database(_dataDirectory)
