@@ -358,14 +358,14 @@ Partial Public Class MainForm
 
     Private Sub btnAddSnippet_Click(sender As Object, e As EventArgs) Handles btnAddSnippet.Click
         If _selectedProject Is Nothing Then Return
-        Using form As New SnippetForm(_selectedProject.Id)
+        Using form As New SnippetForm(_selectedProject.Id, _database)
             If form.ShowDialog(Me) = DialogResult.OK Then LoadSnippets()
         End Using
     End Sub
 
     Private Sub btnEditSnippet_Click(sender As Object, e As EventArgs) Handles btnEditSnippet.Click
         If _selectedSnippet Is Nothing OrElse _selectedProject Is Nothing Then Return
-        Using form As New SnippetForm(_selectedProject.Id, _selectedSnippet)
+        Using form As New SnippetForm(_selectedProject.Id, _selectedSnippet, _database)
             If form.ShowDialog(Me) = DialogResult.OK Then LoadSnippets()
         End Using
     End Sub

@@ -11,26 +11,22 @@ Public Class SnippetForm
     '========================== //
     '  C O N S T R U C T O R S  //
     '========================== //
-    Public Sub New(projectId As Integer)
+    Public Sub New(projectId As Integer, database As Database)
         InitializeComponent()
         WireUpTimer()
         _projectId = projectId
-        ' Data is kept in a folder under the user's roaming application data.
-        _database = New Database(System.IO.Path.Combine(
-            System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),
-            "Legion Projects Manager"))
+        ' Saves go through the database the main window has open, in portable mode too.
+        _database = database
         _snippet = New SnippetRecord()
         _snippet.ProjectId = projectId
         cboLanguage.Text = "VB.NET"
     End Sub
 
-    Public Sub New(projectId As Integer, existing As SnippetRecord)
+    Public Sub New(projectId As Integer, existing As SnippetRecord, database As Database)
         InitializeComponent()
         WireUpTimer()
         _projectId = projectId
-        _database = New Database(System.IO.Path.Combine(
-            System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),
-            "Legion Projects Manager"))
+        _database = database
         ' The record passed in is edited in place. btnOK_Click overwrites its fields before the
         ' save is tried.
         _snippet = existing
