@@ -18,7 +18,7 @@ Public Class Database
         ' because SQLite will not create missing folders.
         Directory.CreateDirectory(dataDirectory)
         _dbPath = Path.Combine(dataDirectory, "Legion.db")
-        _connectionString = $"Data Source={_dbPath}"
+        _connectionString = $"Data Source={_dbPath};Pooling=False"
         ' Runs on every construction. IF NOT EXISTS makes repeat runs harmless, but it also means
         ' a column added here later never reaches an existing database file.
         Initialize()
