@@ -42,12 +42,18 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Answer timers still waiting for a dialog; a test that ends early leaves none for the next.
+    ''' </summary>
+    Friend ReadOnly Pending As New List(Of Timer)
+
+    ''' <summary>
     ''' Answers the dialogs that open from now on, one step each, in the order they open.
     ''' </summary>
     Sub Answer(ParamArray steps As Action(Of Form)())
         Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim index As Integer = 0
         Dim timer As New Timer With {.Interval = 50}
+        Pending.Add(timer)
         AddHandler timer.Tick,
             Sub()
                 Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
@@ -121,6 +127,10 @@ Public MustInherit Class UiTest
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each timer As Timer In Pending
+            timer.Dispose()
+        Next
+        Pending.Clear()
         For Each openForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
             openForm.Close()
         Next
