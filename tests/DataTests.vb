@@ -3,10 +3,6 @@ Imports System.IO.Compression
 Public Class DataTests
     Inherits UiTest
 
-    Private Shared Function Listed(main As MainForm) As String()
-        Return main.lstProjects.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
-    End Function
-
     ''' <summary>
     ''' A backup archive made from a data folder holding Projects/1/Screenshots/r.png and, when
     ''' asked, a Legion.db with one project named Restored.
@@ -53,7 +49,7 @@ Public Class DataTests
 
         Restore(main, MakeArchive(withDatabase:=True))
 
-        Assert.Equal({"Restored"}, Listed(main))
+        Assert.Equal({"Restored"}, ListedProjects(main))
         Assert.False(File.Exists(Path.Combine(AppDataFolder(), "stray.txt")))
         Assert.False(Directory.Exists(Path.Combine(AppDataFolder(), "Projects", "9")))
         Assert.True(File.Exists(Path.Combine(AppDataFolder(), "Projects", "1", "Screenshots", "r.png")))
@@ -65,7 +61,7 @@ Public Class DataTests
 
         Restore(main, MakeArchive(withDatabase:=False))
 
-        Assert.Equal({"Current"}, Listed(main))
+        Assert.Equal({"Current"}, ListedProjects(main))
         Assert.False(File.Exists(Path.Combine(AppDataFolder(), "stray.txt")))
         Assert.True(File.Exists(Path.Combine(AppDataFolder(), "Projects", "1", "Screenshots", "r.png")))
     End Sub

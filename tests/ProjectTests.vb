@@ -109,16 +109,15 @@ Public Class ProjectTests
     <Fact>
     Sub Search_filters_the_list_by_name_type_or_tags()
         Dim main As MainForm = OpenMain(Project("Alpha"), Project("Beta", "Python"), Project("Gamma", tags:="web, tools"))
-        Dim listed = Function() main.lstProjects.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
 
         main.txtSearch.Text = "alp"
-        Assert.Equal({"Alpha"}, listed())
+        Assert.Equal({"Alpha"}, ListedProjects(main))
         main.txtSearch.Text = "python"
-        Assert.Equal({"Beta"}, listed())
+        Assert.Equal({"Beta"}, ListedProjects(main))
         main.txtSearch.Text = "tools "
-        Assert.Equal({"Gamma"}, listed())
+        Assert.Equal({"Gamma"}, ListedProjects(main))
         main.txtSearch.Text = ""
-        Assert.Equal(3, listed().Length)
+        Assert.Equal(3, ListedProjects(main).Length)
     End Sub
 
     <Fact>

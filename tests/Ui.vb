@@ -37,6 +37,10 @@ Module Ui
         Return New ProjectRecord() With {.Name = name, .ProjectType = type, .Tags = tags}
     End Function
 
+    Function ListedProjects(main As MainForm) As String()
+        Return main.lstProjects.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+    End Function
+
     Sub SelectFirstProject(main As MainForm)
         main.lstProjects.Items(0).Selected = True
     End Sub
