@@ -110,6 +110,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub LoadProjects()
+        ' Clearing the selection first raises SelectedIndexChanged, which Items.Clear does not do
+        ' under Mono, so a project that was selected is no longer shown.
+        lstProjects.SelectedItems.Clear()
         lstProjects.Items.Clear()
         Dim search As String = txtSearch.Text.Trim()
         For Each project As ProjectRecord In _database.GetProjects(search)
@@ -125,17 +128,17 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' List items hold only the project Id, so the full record is reloaded from the database on
-    ''' each selection. UpdateUiState runs last because the list loaders clear the snippet,
-    ''' screenshot and note selections.
+    ''' each selection. With no selection the details, snippets, screenshots and notes are cleared.
+    ''' UpdateUiState runs last because the list loaders clear the snippet, screenshot and note
+    ''' selections.
     ''' </summary>
     Private Sub lstProjects_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstProjects.SelectedIndexChanged
         If lstProjects.SelectedItems.Count = 0 Then
             _selectedProject = Nothing
-            UpdateUiState()
-            Return
+        Else
+            Dim id As Integer = CInt(lstProjects.SelectedItems(0).Tag)
+            _selectedProject = _database.GetProject(id)
         End If
-        Dim id As Integer = CInt(lstProjects.SelectedItems(0).Tag)
-        _selectedProject = _database.GetProject(id)
         ShowProject()
         LoadSnippets()
         LoadScreenshots()
@@ -144,7 +147,16 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ShowProject()
-        If _selectedProject Is Nothing Then Return
+        If _selectedProject Is Nothing Then
+            ' The details go back to the text they have before any project is shown.
+            lblProjectTitle.Text = "No project selected"
+            For Each valueLabel As Label In {lblProjectType, lblVersion, lblStatus, lblStarted, lblWebsite, lblRepository, lblLocalPath, lblTags}
+                valueLabel.Text = "—"
+            Next
+            txtDescription.Text = ""
+            txtNotes.Text = ""
+            Return
+        End If
         lblProjectTitle.Text = _selectedProject.Name
         lblProjectType.Text = _selectedProject.ProjectType
         ' The label adds a "Version " prefix, while the list column shows the bare value.
@@ -160,6 +172,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub LoadSnippets()
+        ' As in LoadProjects, this raises SelectedIndexChanged, which forgets the selected snippet
+        ' and empties its view.
+        lstSnippets.SelectedItems.Clear()
         lstSnippets.Items.Clear()
         If _selectedProject Is Nothing Then Return
         For Each snippet As SnippetRecord In _database.GetSnippets(_selectedProject.Id)

@@ -104,6 +104,9 @@ Public Class ProjectTests
         Assert.Empty(db.GetProjectNotes(1))
         Assert.False(Directory.Exists(folder))
         Assert.Empty(main.lstProjects.Items)
+        Assert.Equal("No project selected", main.lblProjectTitle.Text)
+        Assert.Empty(main.lstSnippets.Items)
+        Assert.Empty(main.lstProjectNotes.Items)
     End Sub
 
     <Fact>
@@ -112,8 +115,18 @@ Public Class ProjectTests
 
         main.txtSearch.Text = "alp"
         Assert.Equal({"Alpha"}, ListedProjects(main))
+        Dim db As New Database(AppDataFolder())
+        db.SaveSnippet(New SnippetRecord() With {.ProjectId = 1, .Title = "s", .Code = "x"})
+        db.SaveProjectNote(New ProjectNoteRecord() With {.ProjectId = 1, .NoteText = "n"})
+        SelectFirstProject(main)
+        main.lstSnippets.Items(0).Selected = True
         main.txtSearch.Text = "python"
         Assert.Equal({"Beta"}, ListedProjects(main))
+        ' The filtered-out project's details, snippets and notes are no longer shown.
+        Assert.Equal({"No project selected", "—"}, {main.lblProjectTitle.Text, main.lblProjectType.Text})
+        Assert.Empty(main.lstSnippets.Items)
+        Assert.Equal("", main.txtSnippet.Text)
+        Assert.Empty(main.lstProjectNotes.Items)
         main.txtSearch.Text = "tools "
         Assert.Equal({"Gamma"}, ListedProjects(main))
         main.txtSearch.Text = ""
