@@ -47,6 +47,7 @@ Partial Class ProjectNoteForm
         ' 
         txtNote.Location = New Drawing.Point(18, 78)
         txtNote.Multiline = True
+        txtNote.AcceptsReturn = True
         txtNote.ScrollBars = ScrollBars.Vertical
         txtNote.Font = New Drawing.Font("Segoe UI", 10F)
         txtNote.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom
@@ -56,7 +57,7 @@ Partial Class ProjectNoteForm
         ' 
         btnOK.Text = "Save Note"
         btnOK.Size = New Drawing.Size(100, 32)
-        btnOK.Location = New Drawing.Point(342, 280)
+        btnOK.Location = New Drawing.Point(322, 280)
         btnOK.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         ' 
         ' btnCancel

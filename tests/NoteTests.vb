@@ -15,12 +15,16 @@ Public Class NoteTests
     <Fact>
     Sub Add_note_refuses_an_empty_note_and_lists_the_saved_one_newest_first()
         Dim main As MainForm = OpenWithNote("older", New Date(2020, 5, 6, 7, 8, 0))
-        Dim stayedOpen As Boolean
+        Dim stayedOpen, enterLeftToNote As Boolean
         Dim shownDate As Date
         Answer(Sub(f)
                    Dim note As ProjectNoteForm = DirectCast(f, ProjectNoteForm)
                    shownDate = note.dtpNoteDate.Value
                    stayedOpen = RefusedWhenEmpty(note.btnOK)
+                   ' Enter while typing, as the message loop hands it on: left to the note box, which adds a new line.
+                   note.txtNote.Text = "first line"
+                   Dim enter As Message = Message.Create(note.txtNote.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+                   enterLeftToNote = Not note.txtNote.PreProcessMessage(enter) AndAlso note.Visible
                    note.txtNote.Text = "  newer  "
                    note.btnOK.PerformClick()
                End Sub)
@@ -28,6 +32,7 @@ Public Class NoteTests
         main.mnuAddProjectNote.PerformClick()
 
         Assert.True(stayedOpen)
+        Assert.True(enterLeftToNote)
         Assert.InRange(shownDate, Date.Now.AddMinutes(-1), Date.Now)
         Assert.Equal({"newer", "older"}, ListedNotes(main))
         Assert.Equal("2020-05-06 07:08", main.lstProjectNotes.Items(1).Text)
