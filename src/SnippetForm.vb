@@ -34,7 +34,8 @@ Public Class SnippetForm
         cboLanguage.Text = existing.Language
         txtCode.Text = existing.Code
         txtNotes.Text = existing.Notes
-        SyntaxHighlighter.Highlight(txtCode, cboLanguage.Text)
+        ' Highlight needs the editor's handle, which exists only once the form is shown.
+        AddHandler Shown, Sub(s, e) SyntaxHighlighter.Highlight(txtCode, cboLanguage.Text)
     End Sub
 
     ''' <summary>
