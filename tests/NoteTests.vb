@@ -21,7 +21,7 @@ Public Class NoteTests
                    Dim note As ProjectNoteForm = DirectCast(f, ProjectNoteForm)
                    shownDate = note.dtpNoteDate.Value
                    stayedOpen = RefusedWhenEmpty(note.btnOK)
-                   ' Enter while typing, as the message loop hands it on: left to the note box, which adds a new line.
+                   ' Enter while typing, as the message loop hands it on: left to the note box, not to Save Note.
                    note.txtNote.Text = "first line"
                    Dim enter As Message = Message.Create(note.txtNote.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
                    enterLeftToNote = Not note.txtNote.PreProcessMessage(enter) AndAlso note.Visible
